@@ -11,6 +11,7 @@ Namespace ASP
 <System.Runtime.CompilerServices.CompilerGlobalScope()> _
 Public Class labresult_resulturinemicroscopy_aspx
     Inherits Global.LabResult_ResultUrineMicrology
+    Implements System.Web.SessionState.IRequiresSessionState
 
     ''' <summary>
     ''' These are shared, so there is one copy per application domain. The first instance fills
