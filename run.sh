@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
 # Builds, starts, stops and tests the urine microscopy result screen on this machine's loopback:
 # PostgreSQL on 127.0.0.1:54329, fastcgi-mono-server4 on 127.0.0.1:9090, nginx on 127.0.0.1:8090.
-# Usage: ./run.sh start | stop | test
+# Usage: ./run.sh start | stop | test (test starts the program, then runs the tests against it)
 set -euo pipefail
 cd "$(dirname "$0")"
 PGBIN=/usr/lib/postgresql/15/bin PGDATA=/tmp/urinelab-pg PGPORT=54329 RUN=/tmp/urinelab-run WEBPORT=8090 FCGIPORT=9090
@@ -64,6 +64,6 @@ stop() {
 case "${1:-}" in
   start) start ;;
   stop) stop ;;
-  test) db; newdb urinelab_test; dotnet test tests/Tests.vbproj ;;
+  test) start >/dev/null; dotnet test tests/Tests.vbproj ;;
   *) echo "usage: $0 start | stop | test"; exit 2 ;;
 esac

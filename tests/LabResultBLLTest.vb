@@ -69,15 +69,15 @@ Public Class LabResultBLLTest
     Public Sub PrintQueriesTakeOnlyEnteredLinesAndTheAppendedCondition()
         Dim bill = NewBill()
         Dim condition = " and TESTRESULT.PDC_TESTREPTYPE in ('U') and testresult.TSC_PDCODESUB='UM'  and testresult.BMC_CNT='1'"
-        Assert.Equal(0, bll.GetResultVerification("", "L1", condition, "HO", bill, "", False, False, False).Rows.Count)
+        Assert.Equal(0, bll.GetResultVerification("", bill, condition, bill, bill, "", False, False, False).Rows.Count)
         Assert.Equal(0, bll.GetSelectedResultForTempPrint(bill).Rows.Count)
 
         Scalar("UPDATE test_line SET tsc_resultentered = 'Y' WHERE bmc_slno = @p0", bill)
-        Dim line = bll.GetResultVerification("", "L1", condition, "HO", bill, "", False, False, False)
+        Dim line = bll.GetResultVerification("", bill, condition, bill, bill, "", False, False, False)
         Assert.Equal(1, line.Rows.Count)
         Assert.Equal("UM", line.Rows(0)("TSC_PDCODESUB"))
         Assert.Equal("U", line.Rows(0)("PDC_REPTYPE"))
-        Assert.Equal(0, bll.GetResultVerification("", "L2", condition, "HO", bill, "", False, False, False).Rows.Count)
+        Assert.Equal(0, bll.GetResultVerification("", "L2", condition, bill, bill, "", False, False, False).Rows.Count)
         Assert.Equal(2, bll.GetSelectedResultForTempPrint(bill).Rows.Count)
     End Sub
 End Class
