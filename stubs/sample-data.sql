@@ -9,7 +9,7 @@ INSERT INTO test_line (bmc_slno, bmc_cnt, pd_code, tsc_pdcodesub, test_name, pg_
     ('BS1001', '1', 'URINE', 'UM', 'Urine Microscopy', 'CP', 'U', 'L1', 'SC1001', 'WL-0007', 'SN-1001', 'N'),
     ('BS1001', '2', 'HAEM', 'CBC', 'Complete Blood Count', 'HM', 'H', 'L1', 'SC1002', 'WL-0008', 'SN-1002', 'Y'),
     ('BS1002', '1', 'URINE', 'UM', 'Urine Microscopy', 'CP', 'U', 'L1', 'SC1003', 'WL-0009', 'SN-1003', 'N');
-INSERT INTO lab_technician VALUES ('LT01', 'Anil Joseph', 'LABUSER'), ('LT02', 'Sunita Rao', NULL);
+INSERT INTO lab_technician VALUES ('LT01', 'Anil Joseph', 'LABUSER'), ('LT02', 'Sunita Rao', 'VIEWER');
 INSERT INTO lab_parameter VALUES ('HO', 'L1', 'Y', 'Y');
 -- LABUSER has the three rights the screen asks for; VIEWER has none.
 INSERT INTO user_right VALUES ('HO', 'LABUSER', 'LR', 'ALLOW_LABTECH_CHANGE'), ('HO', 'LABUSER', 'LR', 'PROVI_RESULTMARK_INENTRY'),
