@@ -16,13 +16,14 @@ db() { # starts PostgreSQL, making its data folder the first time
     su postgres -c "$PGBIN/pg_ctl -D $PGDATA -w -l $PGDATA/log -o '-p $PGPORT -k /tmp -c listen_addresses=127.0.0.1' start" >/dev/null
 }
 sql() { psql -h 127.0.0.1 -p $PGPORT -U postgres -v ON_ERROR_STOP=1 -q "$@"; }
-newdb() { sql -c "DROP DATABASE IF EXISTS $1" -c "CREATE DATABASE $1" && sql -d $1 -f src/schema.sql; }
 
 start() {
   dotnet build -nologo -v q src/App.vbproj && dotnet build -nologo -v q stubs/Stubs.vbproj
   npm ci --no-audit --no-fund --silent && mkdir -p site/Scripts && cp node_modules/jquery/dist/jquery.min.js site/Scripts/
   db
-  if ! sql -d urinelab -c "SELECT 1" >/dev/null 2>&1; then newdb urinelab && sql -d urinelab -f stubs/sample-data.sql; fi
+  if ! sql -d urinelab -c "SELECT 1" >/dev/null 2>&1; then
+    sql -c "CREATE DATABASE urinelab" && sql -d urinelab -f src/schema.sql -f stubs/sample-data.sql
+  fi
   mkdir -p $RUN
   if ! [ -f $RUN/fastcgi.pid ] || ! kill -0 "$(cat $RUN/fastcgi.pid)" 2>/dev/null; then
     fastcgi-mono-server4 /applications=/:"$PWD/site" /socket=tcp:127.0.0.1:$FCGIPORT >$RUN/fastcgi.log 2>&1 &
