@@ -20,6 +20,9 @@ sql() { psql -h 127.0.0.1 -p $PGPORT -U postgres -v ON_ERROR_STOP=1 -q "$@"; }
 start() {
   dotnet build -nologo -v q src/App.vbproj && dotnet build -nologo -v q stubs/Stubs.vbproj
   npm ci --no-audit --no-fund --silent && mkdir -p site/Scripts && cp node_modules/jquery/dist/jquery.min.js site/Scripts/
+  mkdir -p site/jqueryui/css/cupertino site/CSS && cp -r node_modules/jquery-ui-themes/themes/cupertino/images site/jqueryui/css/cupertino/
+  cp node_modules/jquery-ui-themes/themes/cupertino/jquery-ui.css site/jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css
+  cp node_modules/jquery-datetimepicker/jquery.datetimepicker.css site/CSS/
   db
   if ! sql -d urinelab -c "SELECT 1" >/dev/null 2>&1; then
     sql -c "CREATE DATABASE urinelab" && sql -d urinelab -f src/schema.sql -f stubs/sample-data.sql
