@@ -64,7 +64,7 @@ Partial Class LabResult_ResultUrineMicrology
                             DivDoctor.InnerText = ""
                             hdnDoctorCode.Value = ""
                         End If
-                        If Not IsNothing(DtHeader.Rows(0).Item("BMC_IPOP")) Then
+                        If Not IsDBNull(DtHeader.Rows(0).Item("BMC_IPOP")) Then
                             If DtHeader.Rows(0).Item("BMC_IPOP").Trim.Length > 0 Then
                                 Dim patTyp = DtHeader.Rows(0).Item("BMC_IPOP").Trim
                                 If patTyp = "I" Then

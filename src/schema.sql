@@ -22,7 +22,7 @@ CREATE TABLE bill (
     hospital_code varchar(10) NOT NULL REFERENCES hospital,
     patient_no varchar(20) NOT NULL REFERENCES patient,
     doctor_code varchar(10) REFERENCES doctor,
-    bmc_ipop char(1) NOT NULL           -- I in-patient, O out-patient
+    bmc_ipop char(1)                    -- I in-patient, O out-patient
 );
 -- A bill's test lines: bmc_cnt is the bill line, pd_code its procedure, tsc_pdcodesub the test.
 CREATE TABLE test_line (

@@ -30,7 +30,7 @@ Public Class ResultScreenTest
         Assert.Contains("disabled", screen.Tag("txtEnteredBy"))
         Assert.Contains("disabled", screen.Tag("chkProvisionalResult"))
 
-        Scalar("UPDATE lab_parameter SET worklist_required = 'N', sc_required = 'N' WHERE ho_code = @p0", bill)
+        Scalar("UPDATE lab_parameter SET worklist_required = 'N', sc_required = 'N' WHERE ho_code = @p0; UPDATE bill SET bmc_ipop = NULL WHERE bmc_slno = @p0", bill)
         Grant(bill, "ALLOW_LABTECH_CHANGE", "PROVI_RESULTMARK_INENTRY")
         screen.Open(bill)
         Assert.False(screen.Fields.ContainsKey("chkHideResult"))
