@@ -183,6 +183,7 @@ Partial Class LabResult_ResultUrineMicrology
 
     Protected Sub btnTempSave_Click(sender As Object, e As EventArgs) Handles btnTempSave.ServerClick
         Try
+            If CType(ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_LABTECH_CHANGE'").Count = 0 Then hdnLabTechCode.Value = ViewState("LabTechCode")
             Dim validationFailStatus As Boolean = validateEntries()
             If validationFailStatus = True Then
                 Exit Sub
@@ -210,7 +211,7 @@ Partial Class LabResult_ResultUrineMicrology
             objUrineMicroscopyResultEntryDto.UMR_OutLet = hdnOutletCode.Value.Trim
             objUrineMicroscopyResultEntryDto.UMR_EntryDate = DateTime.Now
             objUrineMicroscopyResultEntryDto.UMR_BillBookNo = hdnBillBookNo.Value.Trim
-            objUrineMicroscopyResultEntryDto.UMR_User = hdnUserCode.Value.Trim
+            objUrineMicroscopyResultEntryDto.UMR_User = Session("UserCode").ToString.Trim
             objUrineMicroscopyResultEntryDto.UMR_GroupOfTest = hdnTestGroup.Value.Trim
             objUrineMicroscopyResultEntryDto.UMR_Test = hdnTestCode.Value.Trim
             objUrineMicroscopyResultEntryDto.UMR_BillNo = hdnBillNo.Value.Trim
@@ -379,6 +380,7 @@ Partial Class LabResult_ResultUrineMicrology
 
             End If
         End If
+        ViewState("LabTechCode") = hdnLabTechCode.Value
         dt = New DataTable
         dt = New LabResultBLL().GetProvionalAndHideStatus(hdnBillBookNo.Value.Trim, hdnBillNo.Value.Trim, hdnTestCode.Value.Trim, hdnTestGroup.Value.Trim)
         If dt.Rows.Count > 0 Then

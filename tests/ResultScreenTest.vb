@@ -81,15 +81,23 @@ Public Class ResultScreenTest
         Assert.Contains("ShowError('Warning','RBC cannot be blank');", screen.Post("btnTempSave"))
         Assert.Equal("0  ", Rows(bill))
 
+        Dim other = NewBill()
         screen.Fields("txtRBC") = "1-2"
+        screen.Fields("hdnUserCode") = other
+        screen.Fields("hdnLabTechCode") = other
         Assert.Contains("ShowSuccess();", screen.Post("btnTempSave"))
         Dim serial = bill & "/" & Date.Now.Year & "/1"
         Assert.Equal("1 " & serial & " Nil", Rows(bill))
+        Assert.Equal(bill & " " & bill, Scalar("SELECT user_code || ' ' || urd_done FROM urine_microscopy_result WHERE bmc_slno = @p0", bill))
+
+        Grant(bill, "ALLOW_LABTECH_CHANGE")
 
         screen.Open(bill)
         screen.Fields("txtPusCells") = "4-6"
+        screen.Fields("hdnLabTechCode") = other
         Assert.Contains("ShowSuccess();", screen.Post("btnTempSave"))
         Assert.Equal("1 " & serial & " 4-6", Rows(bill))
+        Assert.Equal(bill & " " & other, Scalar("SELECT user_code || ' ' || urd_done FROM urine_microscopy_result WHERE bmc_slno = @p0", bill))
 
         Scalar("UPDATE test_line SET tsc_verified = 'Y' WHERE bmc_slno = @p0", bill)
         screen.Fields("txtPusCells") = "8-10"
