@@ -232,7 +232,7 @@ Partial Class LabResult_ResultUrineMicrology
                 RunScript("ShowSuccess();")
                 LoadExisingDetails()
             ElseIf objUrineMicroscopyResultEntryDtoReturn.ReturnStatus = "C" Then
-                RunScript("ShowError('Warning','Cannot save the result, " + objUrineMicroscopyResultEntryDtoReturn.ReturnRemark + " is already verified ');", 1)
+                RunScript("ShowError('Warning','Cannot save the result, " + objUrineMicroscopyResultEntryDtoReturn.ReturnRemark + " is already verified ');", True)
             Else
                 Throw New Exception("Save Failed")
             End If
