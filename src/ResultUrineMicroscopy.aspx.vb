@@ -25,7 +25,6 @@ Partial Class LabResult_ResultUrineMicrology
                     If Len(Request("namemainproc")) > 0 Then LBLtest.Text += "Procedure Name : " + HttpUtility.HtmlEncode(Request("namemainproc").Trim) + " | "
                     If Len(Request("TestName")) > 0 Then LBLtest.Text += "Test Name : " + HttpUtility.HtmlEncode(Request("TestName").Trim) Else LBLtest.Text += "Test Name : "
 
-                    DtHeader = New DataTable
                     DtHeader = New LabResultBLL().GetHeaderDetailsForResultScreen(hdnBillBookNo.Value.Trim)
                     If DtHeader.Rows.Count > 0 Then
                         If Not IsDBNull(DtHeader.Rows(0).Item("BM_NO")) Then
@@ -143,7 +142,6 @@ Partial Class LabResult_ResultUrineMicrology
                 Else
                     txtEnteredBy.Disabled = True
                 End If
-                CheckChangePermission = 0
                 CheckChangePermission = CType(ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='PROVI_RESULTMARK_INENTRY'").Count
                 If CheckChangePermission > 0 Then
                     chkProvisionalResult.Attributes.Remove("disabled")
@@ -158,13 +156,12 @@ Partial Class LabResult_ResultUrineMicrology
     End Sub
     Private Sub LoadRights()
         Dim ObjMenu As New MenuBLL
-        Dim dtRights As New DataTable
+        Dim dtRights As DataTable
         dtRights = ObjMenu.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "LR", "S", "")
         ViewState("Rights") = dtRights
         'Load Paramters required
         Dim objLabResultBLL = New LabResultBLL
-        Dim objGenFun = New GenFunction
-        Dim objLabParameterSettingDto = New LABParameterSettingDTO()
+        Dim objLabParameterSettingDto As LABParameterSettingDTO
         objGenFun.CheckSession()
         objLabParameterSettingDto = objLabResultBLL.GetLabParameter(Session("HoCode"), Session("LbCode"))
         Dim WorkListRequired As Char = objLabParameterSettingDto.WorkListRequired
@@ -343,7 +340,7 @@ Partial Class LabResult_ResultUrineMicrology
         ScriptManager.RegisterClientScriptBlock(Me, Me.GetType(), Date.Now.ToString("yyyyMMddHHmmss") & Rnd(1500), Script, True)
     End Sub
     Public Sub LoadExisingDetails()
-        Dim dt As New DataTable
+        Dim dt As DataTable
         dt = New LabResultBLL().GetExistingUrineMicroscopyResult(hdnBillBookNo.Value.Trim, hdnBillNo.Value.Trim, hdnTestCode.Value.Trim)
         If dt.Rows.Count > 0 Then
             hdnRequiredAction.Value = "U"
@@ -370,7 +367,7 @@ Partial Class LabResult_ResultUrineMicrology
             hdnRequiredAction.Value = "I"
 
             RunScript("$('#btnPrint').attr('disabled','disabled');", True)
-            Dim dtLabTech As New DataTable
+            Dim dtLabTech As DataTable
             dtLabTech = New LabResultBLL().GetDefaultLabTechnician(hdnUserCode.Value)
             If dtLabTech.Rows.Count > 0 Then
                 txtEnteredBy.Value = dtLabTech.Rows(0)("LTC_DESC")
@@ -381,7 +378,6 @@ Partial Class LabResult_ResultUrineMicrology
             End If
         End If
         ViewState("LabTechCode") = hdnLabTechCode.Value
-        dt = New DataTable
         dt = New LabResultBLL().GetProvionalAndHideStatus(hdnBillBookNo.Value.Trim, hdnBillNo.Value.Trim, hdnTestCode.Value.Trim, hdnTestGroup.Value.Trim)
         If dt.Rows.Count > 0 Then
             If dt.Rows(0).Item("ProvisionalResult") = "P" Then
@@ -407,13 +403,12 @@ Partial Class LabResult_ResultUrineMicrology
 
 
     Protected Sub btnPrint_ServerClick(sender As Object, e As EventArgs) Handles btnPrint.ServerClick
-        Dim objGenFun As New GenFunction
         Try
 
             Dim dtHideAndNonHide As New DataTable
 
             Dim LabResultBLL = New LabResultBLL()
-            Dim dtCheck As New DataTable
+            Dim dtCheck As DataTable
             dtCheck = LabResultBLL.GetResultVerification("", System.Web.HttpContext.Current.Session("lbCode"), " and TESTRESULT.PDC_TESTREPTYPE in ('U') and testresult.TSC_PDCODESUB='" & hdnTestCode.Value.Trim.Replace("'", "''") & "'  and testresult.BMC_CNT='" & Replace(Request("bmcCnt"), "'", "''") & "'", System.Web.HttpContext.Current.Session("HoCode"), Request("BmcSlno"), "", False, False, False)
             If dtCheck.Rows.Count > 0 Then
                 Dim CheckChangePermission As Integer = 0
@@ -506,10 +501,8 @@ Partial Class LabResult_ResultUrineMicrology
     End Sub
 
     Protected Sub btnViewpreResult_ServerClick(sender As Object, e As EventArgs) Handles btnViewpreResult.ServerClick
-        Dim objGenFun As New GenFunction
         Try
             Dim BmcSlno As String = Request("BmcSlno")
-            Dim testResult As New Table
             Dim MenuRights As DataTable
             MenuRights = New MenuBLL().GetUserMenuData(System.Web.HttpContext.Current.Session("HoCode"), System.Web.HttpContext.Current.Session("UserCode"), System.Web.HttpContext.Current.Session("UserName"), "LR", "S", "")
             Dim CheckChangePermission As Integer = 0
@@ -524,7 +517,7 @@ Partial Class LabResult_ResultUrineMicrology
             dt.Columns.Add("PGCODE")
             dt.Columns.Add("SMC_SLNO")
 
-            Dim dtCheck As New DataTable
+            Dim dtCheck As DataTable
             dtCheck = New LabResultBLL().GetSelectedResultForTempPrint(BmcSlno)
 
             For Each value In dtCheck.Rows
