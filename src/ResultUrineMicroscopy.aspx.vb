@@ -407,9 +407,9 @@ Partial Class LabResult_ResultUrineMicrology
 
             Dim dtHideAndNonHide As New DataTable
 
-            Dim LabResultBLL = New LabResultBLL()
+            Dim objLabResultBLL = New LabResultBLL()
             Dim dtCheck As DataTable
-            dtCheck = LabResultBLL.GetResultVerification("", System.Web.HttpContext.Current.Session("lbCode"), " and TESTRESULT.PDC_TESTREPTYPE in ('U') and testresult.TSC_PDCODESUB='" & hdnTestCode.Value.Trim.Replace("'", "''") & "'  and testresult.BMC_CNT='" & Replace(Request("bmcCnt"), "'", "''") & "'", System.Web.HttpContext.Current.Session("HoCode"), Request("BmcSlno"), "", False, False, False)
+            dtCheck = objLabResultBLL.GetResultVerification("", System.Web.HttpContext.Current.Session("lbCode"), " and TESTRESULT.PDC_TESTREPTYPE in ('U') and testresult.TSC_PDCODESUB='" & hdnTestCode.Value.Trim.Replace("'", "''") & "'  and testresult.BMC_CNT='" & Replace(Request("bmcCnt"), "'", "''") & "'", System.Web.HttpContext.Current.Session("HoCode"), Request("BmcSlno"), "", False, False, False)
             If dtCheck.Rows.Count > 0 Then
                 Dim CheckChangePermission As Integer = 0
                 CheckChangePermission = CType(ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_TO_VIEW_HIDDEN_RESU'").Count
